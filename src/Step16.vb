@@ -302,7 +302,7 @@ Friend Class Step16
 
 			'Change to use LabelLine, if printing that it's possible to acquire label length from posprinter, and page mode information acquired from .pagemodeprintarea.
 
-			y = Str(2200) 'Set to 40mm if TMP60P is 4inch printer.
+			y = VB.Str(2200) 'Set to 40mm if TMP60P is 4inch printer.
 			str1 = "0,0," & x & "," & y
 
 			.PageModePrintArea = str1
@@ -317,7 +317,7 @@ Friend Class Step16
 			'o_y = margin
 
 			'Adjust print-area taking account of margin
-			str1 = "0,0," & Str(o_x) & "," & Str(o_y)
+			str1 = "0,0," & VB.Str(o_x) & "," & VB.Str(o_y)
 
 			SetDirectPrint = 3
 			.DirectIO(651, SetDirectPrint, str1)
@@ -363,7 +363,7 @@ Friend Class Step16
 			.PrintNormal(PTR_S_RECEIPT, "$1.00")
 
 
-			str = "0," & Str(y1) & "," & Str(x2) & "," & Str(y1)
+			str = "0," & VB.Str(y1) & "," & VB.Str(x2) & "," & VB.Str(y1)
 			'String ! "000,000,XXX,YYY" (X~:width, Y~:height)
 
 			SetDirectPrint = 1
@@ -378,7 +378,7 @@ Friend Class Step16
 			.PageModeVerticalPosition = y1 + 100
 			.PrintNormal(PTR_S_RECEIPT, "$0.05")
 
-			str = "0," & Str(y1) & "," & Str(x2) & "," & Str(y1)
+			str = "0," & VB.Str(y1) & "," & VB.Str(x2) & "," & VB.Str(y1)
 			' String ! "000,000,XXX,YYY" (X~:width, Y~:height)
 
 			SetDirectPrint = 1
@@ -391,7 +391,7 @@ Friend Class Step16
 			.PageModeVerticalPosition = y1 + 100
 			.PrintNormal(PTR_S_RECEIPT, "$1.05")
 
-			str = "0," & Str(y1) & "," & Str(x2) & "," & Str(y1)
+			str = "0," & VB.Str(y1) & "," & VB.Str(x2) & "," & VB.Str(y1)
 			' String ! "000,000,XXX,YYY" (X~:width, Y~:height)
 
 			SetDirectPrint = 1
@@ -403,18 +403,18 @@ Friend Class Step16
 			y1 = .RecLineSpacing * 4
 			.PageModeVerticalPosition = y1 + 100
 
-			str = "0," & Str(y1) & "," & Str(o_x) & "," & Str(y1)
+			str = "0," & VB.Str(y1) & "," & VB.Str(o_x) & "," & VB.Str(y1)
 			' String ! "000,000,000,YYY" (X~:width, Y~:height)
 
 			SetDirectPrint = 2
 			.DirectIO(650, SetDirectPrint, str)
 
 
-			str = Str(x1) & ",0," & Str(x1) & "," & Str(y1)
+			str = VB.Str(x1) & ",0," & VB.Str(x1) & "," & VB.Str(y1)
 			SetDirectPrint = 2
 			.DirectIO(650, SetDirectPrint, str)
 
-			str = Str(x2) & ",0," & Str(x2) & "," & Str(y1)
+			str = VB.Str(x2) & ",0," & VB.Str(x2) & "," & VB.Str(y1)
 			SetDirectPrint = 2
 			.DirectIO(650, SetDirectPrint, str)
 
