@@ -79,7 +79,7 @@ Namespace AxOposPOSPrinter_CCO
 		End Sub
 
 		Public Sub ClaimDevice(ByVal timeout As Integer)
-			If SetResult(If(CtlState = 1, 101, 0)) Then claimed = True
+			If IsOpen() Then claimed = True
 		End Sub
 
 		Public Property DeviceEnabled As Boolean
@@ -99,7 +99,7 @@ Namespace AxOposPOSPrinter_CCO
 		End Sub
 
 		Public Sub Close()
-			If SetResult(If(CtlState = 1, 101, 0)) Then
+			If IsOpen() Then
 				CtlState = 1
 				claimed = False
 				isEnabled = False
@@ -264,8 +264,12 @@ Namespace AxOposPOSPrinter_CCO
 			Return code = 0
 		End Function
 
+		Private Function IsOpen() As Boolean
+			Return SetResult(If(CtlState = 1, 101, 0))
+		End Function
+
 		Private Function IsClaimed() As Boolean
-			Return SetResult(If(CtlState = 1, 101, If(claimed, 0, 103)))
+			Return IsOpen() AndAlso SetResult(If(claimed, 0, 103))
 		End Function
 
 		'The device must be open, claimed and enabled, and the station the receipt
