@@ -6,7 +6,7 @@ Friend Class Step16
 	Inherits System.Windows.Forms.Form
 	Private bPaperSettingFlag As Boolean
 	
-	Private Declare Sub Sleep Lib "kernel32" (ByVal sec As Integer)
+	Private Declare Sub Sleep Lib "kernel32" (ByVal milliseconds As Integer)
 
 
 #Region "Async-button clicked"
